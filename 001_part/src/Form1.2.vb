@@ -25,7 +25,7 @@ Partial Public Class Form1
             SWITCH = False
             tlTcpListen.Stop()
             Button1.Text = "开启服务"
-            TextBox1.Enabled = True
+            TextBox2.Enabled = True
             Label3.Text = "服务已停止"
             Exit Sub
         End If
@@ -50,7 +50,7 @@ Partial Public Class Form1
 
         '创建对象2
         Try
-            Dim pp As Integer = CInt(TextBox1.Text)
+            Dim pp As Integer = CInt(TextBox2.Text)
             ' The listener binds to every interface; the chosen adapter only sets the address that
             ' is shown and saved.
             ipad = IPAddress.Any
@@ -89,9 +89,24 @@ Partial Public Class Form1
         autoStart = CheckBox1.Checked
         '创建对象1
         s2 = New StreamWriter(Application.StartupPath + "\服务器地址.txt")
-        s2.Write("服务器IP=" & ip & vbCrLf & "端口=" & TextBox1.Text & vbCrLf & "自动开启=" & CStr(autoStart) & vbCrLf & "服务器名=" & servername & vbCrLf & "客户端名=" & clintname)
+        s2.Write("服务器IP=" & ip & vbCrLf & "端口=" & TextBox2.Text & vbCrLf & "自动开启=" & CStr(autoStart) & vbCrLf & "服务器名=" & servername & vbCrLf & "客户端名=" & clintname)
         s2.Close()
-        TextBox1.Enabled = False
+        TextBox2.Enabled = False
+    End Sub
+
+    Private Sub dowork()
+        Try
+            While SWITCH
+                Dim client As TcpClient = tlTcpListen.AcceptTcpClient()
+                tcClient = client
+                blistener = True
+                thd = New Thread(Sub() Listen(client))
+                thd.IsBackground = True
+                thd.Start()
+            End While
+        Catch ex As SocketException
+            ' Button1 stopped the listener.
+        End Try
     End Sub
 
     Private Sub Form1_Disposed(sender As Object, e As EventArgs)

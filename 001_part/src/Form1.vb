@@ -119,6 +119,8 @@ Partial Public Class Form1
                         End If
                         m = s & "  " & 机器名 & "  "
                         Me.Invoke(New EventHandler(Sub(sender As Object, e As EventArgs)
+                                                       ListBox1.Items.Add(m)
+                                                       CMCont()
                                                    End Sub))
 
                         moc2 = searcher.Get()
