@@ -151,6 +151,20 @@ start:
             MessageBox.Show("系统遇到关键性错误,请联系开发者!", "EreECode")
         End Try
     End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' One report line in the form the server's Listen parses: "名称:值" segments joined by "|".
+        Dim report As String = "机器名:" & My.Computer.Name & "|操作系统:" & My.Computer.Info.OSFullName & "|操作系统版本:" & My.Computer.Info.OSVersion
+        For Each mo As ManagementObject In New ManagementObjectSearcher("SELECT * FROM Win32_Processor").Get
+            report &= "|cpu:" & mo.Properties("Name").Value
+        Next
+        report &= "|内存:" & My.Computer.Info.TotalPhysicalMemory
+        For Each mo As ManagementObject In New ManagementObjectSearcher("SELECT * FROM Win32_DiskDrive").Get
+            report &= "|硬盘:" & mo.Properties("Model").Value
+        Next
+        report &= "|客户端IP:" & ipXX & "|MAC地址:" & mac.Replace(vbCrLf, " ")
+        swWriter.WriteLine(report)
+        swWriter.Flush()
+    End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         clickcon()
 
