@@ -8,7 +8,9 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbConnection
+        Implements IDisposable
         Friend ReadOnly Inner As SqliteConnection
+        Friend ReadOnly Commands As New List(Of SqliteCommand)
 
         Public Sub New(ByVal connectionString As String)
             Dim builder As New DbConnectionStringBuilder()
@@ -28,6 +30,15 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Open()
             Inner.Open()
+        End Sub
+
+        ' OLE DB releases the database file when the connection closes; Sqlite keeps it open
+        ' until the commands made on the connection are disposed too.
+        Public Sub Dispose() Implements IDisposable.Dispose
+            For Each command As SqliteCommand In Commands
+                command.Dispose()
+            Next
+            Inner.Dispose()
         End Sub
     End Class
 
@@ -53,11 +64,16 @@ Namespace Global.System.Data.OleDb
 
         Public Sub New(ByVal sql As String, ByVal connection As OleDbConnection)
             Inner = New SqliteCommand(sql, connection.Inner)
+            connection.Commands.Add(Inner)
             Parameters = New OleDbParameterCollection(Inner.Parameters)
         End Sub
 
         Public Function ExecuteNonQuery() As Integer
             Return Inner.ExecuteNonQuery()
+        End Function
+
+        Public Function ExecuteScalar() As Object
+            Return Inner.ExecuteScalar()
         End Function
     End Class
 

@@ -61,11 +61,10 @@ Public Class ClientTests
         Dim port As Integer = FreePort()
         server.TextBox2.Text = CStr(port)
         server.Button1.PerformClick()
-        Dim count As Func(Of Integer) = Function() Query("select * from pc where 机器名=? and 网卡地址 like ?", My.Computer.Name, mac).Rows.Count
-        Dim before As Integer = count()
+        Query("delete from pc where 机器名=? and 网卡地址 like ?", My.Computer.Name, mac)
 
         Connected(port).Button1.PerformClick()
-        Assert.True(Pump(Function() count() = before + 1))
+        Assert.True(Pump(Function() Query("select * from pc where 机器名=? and 网卡地址 like ?", My.Computer.Name, mac).Rows.Count = 1))
         server.Button1.PerformClick()
     End Sub
 

@@ -44,19 +44,27 @@ Module Helpers
         Return texts
     End Function
 
-    ' Sends the line and waits, pumping, until the server closes the connection.
     Sub SendLine(ByVal port As Integer, ByVal line As String)
         Using client As New TcpClient("127.0.0.1", port)
-            Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(line & vbLf)
-            client.GetStream().Write(bytes, 0, bytes.Length)
-            Dim read As Task(Of Integer) = client.GetStream().ReadAsync(New Byte(0) {}, 0, 1)
-            Assert.True(Pump(Function() read.IsCompleted))
+            SendLine(client, line)
         End Using
     End Sub
 
+    ' Sends the line and waits, pumping, until the server closes the connection.
+    Sub SendLine(ByVal client As TcpClient, ByVal line As String)
+        Dim bytes As Byte() = Text.Encoding.UTF8.GetBytes(line & vbLf)
+        client.GetStream().Write(bytes, 0, bytes.Length)
+        Dim read As Task(Of Integer) = client.GetStream().ReadAsync(New Byte(0) {}, 0, 1)
+        Assert.True(Pump(Function() read.IsCompleted))
+    End Sub
+
+    ' How many of this process's open files have the name.
+    Function OpenFiles(ByVal name As String) As Integer
+        Return IO.Directory.GetFiles("/proc/self/fd").Count(Function(fd) If(Mono.Unix.UnixPath.TryReadLink(fd), "").EndsWith(name))
+    End Function
+
     Function Query(ByVal sql As String, ParamArray values As Object()) As DataTable
-        Using connection As New SqliteConnection("Data Source=" & Application.StartupPath & "/数据库.mdb")
-            Dim command As New SqliteCommand(sql, connection)
+        Using connection As New SqliteConnection("Data Source=" & Application.StartupPath & "/数据库.mdb"), command As New SqliteCommand(sql, connection)
             For Each value As Object In values
                 command.Parameters.Add(New SqliteParameter With {.Value = value})
             Next

@@ -57,12 +57,28 @@ Public Class ServerTests
     <Fact>
     Public Sub ReportFromThisMachineIsStoredAndListed()
         Dim name As String = "pc-" & Guid.NewGuid().ToString("N")
-        Dim mac As String = "eth:" & form.netid
-        SendLine(StartService(), "机器名:" & name & "|操作系统:Linux|MAC地址:" & mac)
-        Assert.Equal(mac, Query("select 网卡地址 from pc where 机器名=?", name).Rows(0)(0))
-        Assert.True(Pump(Function() form.ListBox1.Items.Count = 2))
-        Assert.EndsWith(name & "  ", CStr(form.ListBox1.Items(1)))
-        Assert.Equal("已连接 主机端 1", form.label6.Text)
+        Dim mac As String = name & ":" & form.netid
+        Dim port As Integer = StartService()
+        Using first As New TcpClient("127.0.0.1", port)
+            Threading.Thread.Sleep(500)
+            Using second As New TcpClient("127.0.0.1", port)
+                Threading.Thread.Sleep(500)
+                SendLine(first, "机器名:" & name & "|操作系统:Linux|MAC地址:" & mac)
+                Assert.Equal(mac, Query("select 网卡地址 from pc where 机器名=?", name).Rows(0)(0))
+                Assert.True(Pump(Function() form.ListBox1.Items.Count = 2))
+                Assert.EndsWith(name & "  ", CStr(form.ListBox1.Items(1)))
+                Assert.Equal("已连接 主机端 1", form.label6.Text)
+
+                ' The connection opened meanwhile still reports; the same MAC updates the row, and
+                ' leaves the database no more open than before.
+                GC.Collect()
+                GC.WaitForPendingFinalizers()
+                Dim files As Integer = OpenFiles("数据库.mdb")
+                SendLine(second, "机器名:" & name & "-2|MAC地址:" & mac)
+                Assert.Equal({name & "-2"}, Query("select 机器名 from pc where 网卡地址=?", mac).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+                Assert.Equal(files, OpenFiles("数据库.mdb"))
+            End Using
+        End Using
     End Sub
 
     <Fact>

@@ -24,7 +24,7 @@ Partial Public Class Form1
 
         Dim nsStream As NetworkStream
         nsStream = tcClient.GetStream()
-        srRead = New StreamReader(nsStream)
+        Dim srRead As New StreamReader(nsStream)
 
         Dim strMsg As String
         Dim time As DateTime
@@ -38,7 +38,7 @@ Partial Public Class Form1
                 nsStream.Close()
                 srRead.Close()
                 tcClient.Close()
-                thd.Abort()
+                Thread.CurrentThread.Abort()
                 Exit Sub
             Else
                 time = DateTime.Now
@@ -47,7 +47,7 @@ Partial Public Class Form1
                     nsStream.Close()
                     srRead.Close()
                     tcClient.Close()
-                    thd.Abort()
+                    Thread.CurrentThread.Abort()
                     Exit Sub
                 ElseIf Button1.Enabled Then
                     Dim m As String
@@ -111,7 +111,7 @@ Partial Public Class Form1
                         nsStream.Close()
                         srRead.Close()
                         tcClient.Close()
-                        thd.Abort()
+                        Thread.CurrentThread.Abort()
                         Exit Sub
                     Else
                         If Len(mem) >= 244 Then
@@ -136,22 +136,24 @@ Partial Public Class Form1
                         If exsql(mem) Then
                             If ZCed = True Then
                                 strSQL = "update pc set 机器名=?,操作系统=?,操作系统版本=?,cpu=?,内存=?,主板=?,显卡=?,硬盘=?,串口=?,网卡=?,工作组=?,IP地址=?,视频接口=?,上次更新时间=?,监视=?,走动时间=? where 网卡地址=?"
-                                Dim cnLocal As New OleDbConnection(cnStr)
-                                cnLocal.Open()
-                                Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
-                                For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
-                                    cmLocal.Parameters.AddWithValue("?", If(v, ""))
-                                Next
-                                cmLocal.ExecuteNonQuery()
+                                Using cnLocal As New OleDbConnection(cnStr)
+                                    cnLocal.Open()
+                                    Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
+                                    For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
+                                        cmLocal.Parameters.AddWithValue("?", If(v, ""))
+                                    Next
+                                    cmLocal.ExecuteNonQuery()
+                                End Using
                             ElseIf mem.Contains(netid) Then
                                 strSQL = "update pc set 机器名=?,操作系统=?,操作系统版本=?,cpu=?,内存=?,主板=?,显卡=?,硬盘=?,串口=?,网卡=?,工作组=?,IP地址=?,视频接口=?,上次更新时间=?,监视=?,走动时间=? where 网卡地址=?"
-                                Dim cnLocal As New OleDbConnection(cnStr)
-                                cnLocal.Open()
-                                Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
-                                For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
-                                    cmLocal.Parameters.AddWithValue("?", If(v, ""))
-                                Next
-                                cmLocal.ExecuteNonQuery()
+                                Using cnLocal As New OleDbConnection(cnStr)
+                                    cnLocal.Open()
+                                    Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
+                                    For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
+                                        cmLocal.Parameters.AddWithValue("?", If(v, ""))
+                                    Next
+                                    cmLocal.ExecuteNonQuery()
+                                End Using
                             Else
                                 MessageBox.Show("删除ID=时", "删除", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1, MessageBoxOptions.DefaultDesktopOnly)
                             End If
@@ -213,7 +215,7 @@ Partial Public Class Form1
                         nsStream.Close()
                         srRead.Close()
                         tcClient.Close()
-                        thd.Abort()
+                        Thread.CurrentThread.Abort()
                         Exit Sub
                     End If
                 End If
@@ -223,15 +225,16 @@ Partial Public Class Form1
 
     Private Function exsql(ByVal sqlstr As String) As Boolean
         Dim sql As String
-        sql = "delete from pc where 序号=?"
-        Dim local As New OleDbConnection(cnStr)
-        local.Open()
-        Dim cmd As New OleDbCommand(sql, local)
-        cmd.Parameters.AddWithValue("?", If(sqlstr, ""))
-        If CBool(cmd.ExecuteNonQuery()) Then
-            Return True
-        Else
-            Return False
-        End If
+        sql = "select count(*) from pc where 网卡地址=?"
+        Using local As New OleDbConnection(cnStr)
+            local.Open()
+            Dim cmd As New OleDbCommand(sql, local)
+            cmd.Parameters.AddWithValue("?", If(sqlstr, ""))
+            If CBool(cmd.ExecuteScalar()) Then
+                Return True
+            Else
+                Return False
+            End If
+        End Using
     End Function
 End Class
