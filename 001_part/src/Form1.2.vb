@@ -100,7 +100,12 @@ Partial Public Class Form1
                 Dim client As TcpClient = tlTcpListen.AcceptTcpClient()
                 tcClient = client
                 blistener = True
-                thd = New Thread(Sub() Listen(client))
+                ' The connection is closed even when Listen fails part way.
+                thd = New Thread(Sub()
+                                     Using client
+                                         Listen(client)
+                                     End Using
+                                 End Sub)
                 thd.IsBackground = True
                 thd.Start()
             End While

@@ -103,7 +103,7 @@ Partial Public Class Form1
             Me.ToolStrip1.Items(1).Text = Nothing
 
             cnGrid = New OleDbConnection(cnStr)
-            sqlGrid = "SELECT 计算机名称 FROM 临时保存表" 'SQL查询语句
+            sqlGrid = "SELECT * FROM 临时保存表" 'SQL查询语句
             Dim adGrid As New OleDb.OleDbDataAdapter(sqlGrid, cnGrid) '适配器取连接库的所有表
             dsGrid = New DataSet '索引集
             adGrid.Fill(dsGrid, "临时保存表") '填充索引集
@@ -144,6 +144,7 @@ Partial Public Class Form1
             da.Update(dt) '利用da返回的表格数据
 
             MessageBox.Show("更新数据成功:", "提示") '显示数据保存成功
+            Return True
         Catch exp As Exception
             MsgBox(exp.Message)
 
