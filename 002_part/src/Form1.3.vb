@@ -13,12 +13,15 @@ Partial Public Class Form1
                 Me.StatusStrip1.Text = ""
                 ' The exit line is sent and flushed before the stream closes, so the server
                 ' receives it.
-                swWriter.WriteLine("exit")
-                swWriter.Flush()
-                nsStream.Close()
-                swWriter.Close()
-                Me.tcpConnect = False
-                Me.Button3.Enabled = True
+                Try
+                    swWriter.WriteLine("exit")
+                    swWriter.Flush()
+                Finally
+                    nsStream.Close()
+                    swWriter.Close()
+                    Me.tcpConnect = False
+                    Me.Button3.Enabled = True
+                End Try
             End If
             If Me.Disposing Then
                 If Not (components Is Nothing) Then
@@ -96,8 +99,8 @@ Partial Public Class Form1
                                 End If
                                 If fix.Contains("第几排被占用") Then
                                     ' The text converts to Boolean only if it reads as True or
-                                    ' False. Any other value throws, and the outer Catch silently
-                                    ' ends the rest of Load.
+                                    ' False. Any other value throws; its message is shown and the
+                                    ' next CSV line is read.
                                     Me.CheckBox1.Checked = Replace(fix, "第几排被占用", "")
                                     GoTo start
                                 End If
@@ -110,6 +113,8 @@ Partial Public Class Form1
 start:
                         Catch ex As MalformedLineException
                             MsgBox(ex.Message)
+                        Catch ex As InvalidCastException
+                            MsgBox(ex.Message)
                         End Try
                     End While
                 End Using
@@ -118,6 +123,7 @@ start:
                 Me.TextBox1.Text = ip
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub

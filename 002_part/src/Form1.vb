@@ -95,10 +95,8 @@ Partial Public Class Form1
             ' In the 64-bit view the plain Uninstall path holds the native entries and the
             ' WOW6432Node path holds the 32-bit ones, whatever the bitness of this process.
             Dim rkRoot As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry64)
-            ' Both keys are opened with write access, so a user who cannot write under HKLM gets
-            ' an exception here and the outer Catch leaves s3 empty.
-            Dim win64Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath64, True)
-            Dim win32Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath32, True)
+            Dim win64Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath64)
+            Dim win32Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath32)
             Dim s11 As String = ""
             Dim lstSoftWare = New List(Of String)
             Dim win32Keys As String() = win32Path.GetSubKeyNames()
@@ -112,6 +110,7 @@ Partial Public Class Form1
                     If String.Compare(subName, "DisplayName", False) = 0 Then
                         Dim valueKey As RegistryKey = win32Path.OpenSubKey(itemKey)
                         s = valueKey.GetValue(subName).ToString()
+                        valueKey.Close()
                         ' Line breaks are stripped before the duplicate check, so "App" and "App"
                         ' followed by a line break count once. The first key to supply a name
                         ' wins, and the match is case-sensitive.
@@ -120,7 +119,9 @@ Partial Public Class Form1
                         End If
                     End If
                 Next
+                regKey.Close()
             Next
+            win32Path.Close()
 
             ' On 32-bit Windows the Registry64 view falls back to the 32-bit view, where
             ' WOW6432Node does not exist, so win64Path is Nothing. This inner Try lets the list
@@ -135,16 +136,20 @@ Partial Public Class Form1
                         If String.Compare(subName, "DisplayName", False) = 0 Then
                             Dim valueKey As RegistryKey = win64Path.OpenSubKey(itemKey)
                             s = valueKey.GetValue(subName).ToString()
+                            valueKey.Close()
                             If Not lstSoftWare.Contains(s.Replace(vbCr + vbLf, "")) Then
                                 lstSoftWare.Add(s.Replace(vbCr + vbLf, ""))
                             End If
                         End If
                     Next
+                    regKey.Close()
                 Next
+                win64Path.Close()
 
             Catch ex As Exception
 
             End Try
+            rkRoot.Close()
             ' The default comparer sorts by the current culture's string rules.
             lstSoftWare.Sort()
             For Each item In lstSoftWare
