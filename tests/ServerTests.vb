@@ -59,6 +59,7 @@ Public Class ServerTests
         Dim name As String = "pc-" & Guid.NewGuid().ToString("N")
         Dim mac As String = name & ":" & form.netid
         Dim port As Integer = StartService()
+        ' The second connection is accepted after the first and is still open when the first reports.
         Using first As New TcpClient("127.0.0.1", port)
             Threading.Thread.Sleep(500)
             Using second As New TcpClient("127.0.0.1", port)
