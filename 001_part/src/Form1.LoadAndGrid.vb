@@ -61,7 +61,7 @@ Partial Public Class Form1
         End If
 
         servername = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\局域网电脑硬件搜集管理_服务器端 V2.8", True).GetValue("StartName"))
-        clintname = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\局域网电脑硬件搜集管理_服务器端 V2.8", True).GetValue("JiliStartName"))
+        clientname = CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\局域网电脑硬件搜集管理_服务器端 V2.8", True).GetValue("JiliStartName"))
         Me.Text = servername
 
         regPath = "Software\局域网电脑硬件搜集管理_服务器端 V2.8"
@@ -213,21 +213,21 @@ Partial Public Class Form1
                 ' Encoding 0 is the system's default ANSI code page.
                 Dim sw As New StreamWriter(FD1.OpenFile(), System.Text.Encoding.GetEncoding(0))
                 Dim exportText As String = ""
-                Dim timessml As Short
+                Dim columnIndex As Short
 
                 ' Every field is followed by a comma, so each line ends with one.
-                For timessml = 0 To Me.DataGridView1.Columns.Count - 1
-                    exportText &= Me.DataGridView1.Columns(timessml).HeaderText.ToString & ","
+                For columnIndex = 0 To Me.DataGridView1.Columns.Count - 1
+                    exportText &= Me.DataGridView1.Columns(columnIndex).HeaderText.ToString & ","
                 Next
 
                 exportText &= vbNewLine
-                For Each jilupdhjl As DataGridViewRow In DirectCast(Me.DataGridView1, DataGridView).Rows
+                For Each row As DataGridViewRow In DirectCast(Me.DataGridView1, DataGridView).Rows
 
-                    For timessml = 0 To DirectCast(Me.DataGridView1, DataGridView).ColumnCount - 1
+                    For columnIndex = 0 To DirectCast(Me.DataGridView1, DataGridView).ColumnCount - 1
                         ' The new-row placeholder writes no cells but still gets a line break,
                         ' so the file ends with an empty line.
-                        If Not jilupdhjl.IsNewRow Then
-                            exportText &= (jilupdhjl.Cells(timessml).Value.ToString & ",")
+                        If Not row.IsNewRow Then
+                            exportText &= (row.Cells(columnIndex).Value.ToString & ",")
                         End If
                     Next
 

@@ -11,7 +11,7 @@ Partial Public Class Form1
     Dim nsStream As NetworkStream
     Public ip As String
     Dim servername As String
-    Dim clintname As String
+    Dim clientname As String
     Dim SWITCH As Boolean
     Private components As System.ComponentModel.IContainer
 
@@ -50,11 +50,11 @@ Partial Public Class Form1
 
         '创建对象2
         Try
-            Dim pp As Integer = CInt(TextBox2.Text)
+            Dim port As Integer = CInt(TextBox2.Text)
             ' The listener binds to every interface; the chosen adapter only sets the address that
             ' is shown and saved.
             ipad = IPAddress.Any
-            tlTcpListen = New TcpListener(ipad, pp)
+            tlTcpListen = New TcpListener(ipad, port)
             tlTcpListen.Start()
         Catch ex As Exception
             ' Access denial is recognised only by this message text; any other failure shows the
@@ -89,7 +89,7 @@ Partial Public Class Form1
         autoStart = CheckBox1.Checked
         '创建对象1
         s2 = New StreamWriter(Application.StartupPath + "\服务器地址.txt")
-        s2.Write("服务器IP=" & ip & vbCrLf & "端口=" & TextBox2.Text & vbCrLf & "自动开启=" & CStr(autoStart) & vbCrLf & "服务器名=" & servername & vbCrLf & "客户端名=" & clintname)
+        s2.Write("服务器IP=" & ip & vbCrLf & "端口=" & TextBox2.Text & vbCrLf & "自动开启=" & CStr(autoStart) & vbCrLf & "服务器名=" & servername & vbCrLf & "客户端名=" & clientname)
         s2.Close()
         TextBox2.Enabled = False
     End Sub

@@ -57,7 +57,7 @@ Partial Public Class Form1
 
                     Dim 机器名 As String
                     Dim os As String
-                    Dim osverion As String
+                    Dim osversion As String
                     Dim cpu As String
                     Dim ram As String
                     Dim 主板 As String
@@ -66,14 +66,14 @@ Partial Public Class Form1
                     Dim com As String
                     Dim net As String
                     Dim grp As String
-                    Dim mem As String
+                    Dim mac As String
                     Dim ip As String
                     Dim av As String
                     Dim lu As String
                     Dim 黑屏 As String
                     For a = 0 To arr.Count - 1
                         If arr(a).Contains("操作系统版本") Then
-                            osverion = arr(a).Replace("操作系统版本:", "")
+                            osversion = arr(a).Replace("操作系统版本:", "")
                         ElseIf arr(a).Contains("cpu:") Then
                             cpu = arr(a).Replace("cpu:", "")
                         ElseIf arr(a).Contains("内存:") Then
@@ -93,7 +93,7 @@ Partial Public Class Form1
                         ElseIf arr(a).Contains("操作系统") Then
                             os = arr(a).Replace("操作系统:", "")
                         ElseIf arr(a).Contains("MAC地址") Then
-                            mem = arr(a).Replace("MAC地址:", "")
+                            mac = arr(a).Replace("MAC地址:", "")
                         ElseIf arr(a).Contains("工作组") Then
                             grp = arr(a).Replace("工作组:", "")
                         ElseIf arr(a).Contains("客户端IP") Then
@@ -107,15 +107,15 @@ Partial Public Class Form1
                         End If
                     Next
 
-                    If mem = "" Then
+                    If mac = "" Then
                         nsStream.Close()
                         srRead.Close()
                         tcClient.Close()
                         Thread.CurrentThread.Abort()
                         Exit Sub
                     Else
-                        If Len(mem) >= 244 Then
-                            mem = Strings.Left(mem, 244)
+                        If Len(mac) >= 244 Then
+                            mac = Strings.Left(mac, 244)
                         End If
                         m = s & "  " & 机器名 & "  "
                         Me.Invoke(New EventHandler(Sub(sender As Object, e As EventArgs)
@@ -133,23 +133,23 @@ Partial Public Class Form1
 
                         Dim strSQL As String
                         '-----------------------------------------update database begin---------------------------
-                        If exsql(mem) Then
+                        If exsql(mac) Then
                             If ZCed = True Then
                                 strSQL = "update pc set 机器名=?,操作系统=?,操作系统版本=?,cpu=?,内存=?,主板=?,显卡=?,硬盘=?,串口=?,网卡=?,工作组=?,IP地址=?,视频接口=?,上次更新时间=?,监视=?,走动时间=? where 网卡地址=?"
                                 Using cnLocal As New OleDbConnection(cnStr)
                                     cnLocal.Open()
                                     Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
-                                    For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
+                                    For Each v As String In New String() {机器名, os, osversion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mac}
                                         cmLocal.Parameters.AddWithValue("?", If(v, ""))
                                     Next
                                     cmLocal.ExecuteNonQuery()
                                 End Using
-                            ElseIf mem.Contains(netid) Then
+                            ElseIf mac.Contains(netid) Then
                                 strSQL = "update pc set 机器名=?,操作系统=?,操作系统版本=?,cpu=?,内存=?,主板=?,显卡=?,硬盘=?,串口=?,网卡=?,工作组=?,IP地址=?,视频接口=?,上次更新时间=?,监视=?,走动时间=? where 网卡地址=?"
                                 Using cnLocal As New OleDbConnection(cnStr)
                                     cnLocal.Open()
                                     Dim cmLocal As OleDbCommand = New OleDbCommand(strSQL, cnLocal)
-                                    For Each v As String In New String() {机器名, os, osverion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mem}
+                                    For Each v As String In New String() {机器名, os, osversion, cpu, ram, 主板, 显卡, 硬盘, com, net, grp, ip, av, CStr(System.DateTime.Now), lu, 黑屏, mac}
                                         cmLocal.Parameters.AddWithValue("?", If(v, ""))
                                     Next
                                     cmLocal.ExecuteNonQuery()
@@ -167,7 +167,7 @@ Partial Public Class Form1
                                 Dim drupdate As DataRow = table1.Rows.Add()
                                 drupdate("机器名") = 机器名
                                 drupdate("操作系统") = os
-                                drupdate("操作系统版本") = osverion
+                                drupdate("操作系统版本") = osversion
                                 drupdate("cpu") = cpu
                                 drupdate("内存") = ram
                                 drupdate("主板") = 主板
@@ -177,13 +177,13 @@ Partial Public Class Form1
                                 drupdate("网卡") = net
                                 drupdate("工作组") = grp
                                 drupdate("视频接口") = av
-                                drupdate("网卡地址") = mem
+                                drupdate("网卡地址") = mac
                                 drupdate("IP地址") = ip
                                 drupdate("监视") = lu
                                 drupdate("上次更新时间") = System.DateTime.Now
                                 drupdate("走动时间") = 黑屏
                                 myadapter.Update(table1)
-                            ElseIf mem.Contains(netid) Then
+                            ElseIf mac.Contains(netid) Then
                                 Dim myadapter As New OleDbDataAdapter("select * from pc", cnStr)
                                 Dim update As New OleDbCommandBuilder(myadapter)
                                 Dim table1 As New DataTable
@@ -191,7 +191,7 @@ Partial Public Class Form1
                                 Dim drupdate As DataRow = table1.Rows.Add()
                                 drupdate("机器名") = 机器名
                                 drupdate("操作系统") = os
-                                drupdate("操作系统版本") = osverion
+                                drupdate("操作系统版本") = osversion
                                 drupdate("cpu") = cpu
                                 drupdate("内存") = ram
                                 drupdate("主板") = 主板
@@ -201,7 +201,7 @@ Partial Public Class Form1
                                 drupdate("网卡") = net
                                 drupdate("工作组") = grp
                                 drupdate("视频接口") = av
-                                drupdate("网卡地址") = mem
+                                drupdate("网卡地址") = mac
                                 drupdate("IP地址") = ip
                                 drupdate("上次更新时间") = System.DateTime.Now
                                 drupdate("监视") = lu
@@ -223,13 +223,13 @@ Partial Public Class Form1
         End While
     End Sub
 
-    Private Function exsql(ByVal sqlstr As String) As Boolean
+    Private Function exsql(ByVal mac As String) As Boolean
         Dim sql As String
         sql = "select count(*) from pc where 网卡地址=?"
         Using local As New OleDbConnection(cnStr)
             local.Open()
             Dim cmd As New OleDbCommand(sql, local)
-            cmd.Parameters.AddWithValue("?", If(sqlstr, ""))
+            cmd.Parameters.AddWithValue("?", If(mac, ""))
             If CBool(cmd.ExecuteScalar()) Then
                 Return True
             Else
