@@ -24,7 +24,6 @@ Partial Public Class Form1
         Dim dsLink As DataSet
         Dim sqlLink As String
         Dim regkey5 As Microsoft.Win32.RegistryKey
-        Dim regkey7 As Microsoft.Win32.RegistryKey
 
         If Application.StartupPath.Contains("Temp") OrElse Application.StartupPath.Contains("TEMP") Then
             MessageBox.Show("请先解压软件后再运行", "提示")
@@ -83,8 +82,6 @@ Partial Public Class Form1
         Else
             Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\局域网电脑硬件搜集管理_服务器端 V2.8").SetValue("Pid", rmStr, RegistryValueKind.String)
         End If
-
-        regkey7 = Microsoft.Win32.Registry.LocalMachine
 
         ' GetCpuid is called twice. The code is its first 3 plus last 4 characters, so a
         ' 16-character id gives 7 characters. When the id is empty, the stored Pid is used
@@ -221,9 +218,9 @@ Partial Public Class Form1
                 Next
 
                 exportText &= vbNewLine
-                For Each row As DataGridViewRow In DirectCast(Me.DataGridView1, DataGridView).Rows
+                For Each row As DataGridViewRow In Me.DataGridView1.Rows
 
-                    For columnIndex = 0 To DirectCast(Me.DataGridView1, DataGridView).ColumnCount - 1
+                    For columnIndex = 0 To Me.DataGridView1.ColumnCount - 1
                         ' The new-row placeholder writes no cells but still gets a line break,
                         ' so the file ends with an empty line.
                         If Not row.IsNewRow Then

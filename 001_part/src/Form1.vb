@@ -2,7 +2,6 @@ Imports System.IO                '/*引入处理StreamReader所需的空间*/
 Imports System.Net.Sockets
 Imports System.Threading
 Imports System.Management
-Imports System.Object
 Imports System.Data.OleDb    '采用Jet 4.0数据库引擎,用于Access
 
 Partial Public Class Form1
@@ -27,7 +26,6 @@ Partial Public Class Form1
         Dim srRead As New StreamReader(nsStream)
 
         Dim strMsg As String
-        Dim time As DateTime
         Dim s As String
         Dim a As Integer
         Dim arr As String()
@@ -41,8 +39,7 @@ Partial Public Class Form1
                 Thread.CurrentThread.Abort()
                 Exit Sub
             Else
-                time = DateTime.Now
-                s = time.ToShortTimeString
+                s = DateTime.Now.ToShortTimeString
                 If strMsg = "存在" OrElse strMsg = "" Then
                     nsStream.Close()
                     srRead.Close()
