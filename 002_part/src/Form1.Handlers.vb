@@ -144,8 +144,8 @@ start:
         Try
             ' The port text converts implicitly to Integer. A non-numeric port or a failed connect
             ' ends in the generic error below.
-            Dim ClientClose As New TcpClient(Me.TextBox1.Text, Me.TextBox2.Text)
-            Me.nsStream = ClientClose.GetStream
+            Dim client As New TcpClient(Me.TextBox1.Text, Me.TextBox2.Text)
+            Me.nsStream = client.GetStream
             Me.swWriter = New StreamWriter(nsStream)
             ' Connect stays disabled while connected and is re-enabled only in disp.
             Me.Button3.Enabled = False
@@ -200,9 +200,9 @@ start:
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        Dim rooy As RegistryKey = Registry.LocalMachine.OpenSubKey("")
+        Dim root As RegistryKey = Registry.LocalMachine.OpenSubKey("")
         Dim names As String()
-        names = rooy.GetSubKeyNames
+        names = root.GetSubKeyNames
         For Each name As String In names
             Me.TextBox3.Text += name + vbCrLf
         Next

@@ -17,7 +17,7 @@ Partial Public Class Form1
     Dim ip As String
     Dim ipXX As String
     'windows 系统当前用户已安装所有软件注册表信息
-    Dim s3 As String
+    Dim softwareList As String
     Dim IPGET As Boolean
 
     Private components As System.ComponentModel.IContainer
@@ -71,7 +71,7 @@ Partial Public Class Form1
         tcpConnect = False
         ipXX = ""
         IPGET = False
-        s3 = ""
+        softwareList = ""
         ip = ""
         mac = ""
         mactp = ""
@@ -153,17 +153,17 @@ Partial Public Class Form1
             ' The default comparer sorts by the current culture's string rules.
             lstSoftWare.Sort()
             For Each item In lstSoftWare
-                ' s3 is cleared only in the constructor and by the outer Catch, so a second call
-                ' appends to what the first left.
-                s3 = s3 + item + vbCrLf '添加回车
+                ' softwareList is cleared only in the constructor and by the outer Catch, so a
+                ' second call appends to what the first left.
+                softwareList = softwareList + item + vbCrLf '添加回车
             Next
-            s3 = s3.Replace("{FEFC95BF-5603-4518-8BCF-C24D8B2E0951}", "")
-            s3 = s3.Replace("{9AC6BA16-9927-4EFD-8FFA-836A0C2E9CDF}", "")
-            s3 = s3.Replace("   ", "")
-            s3 = s3.Replace(vbCr + vbLf, "")
-            s3 = s3.Replace(" ", "")
+            softwareList = softwareList.Replace("{FEFC95BF-5603-4518-8BCF-C24D8B2E0951}", "")
+            softwareList = softwareList.Replace("{9AC6BA16-9927-4EFD-8FFA-836A0C2E9CDF}", "")
+            softwareList = softwareList.Replace("   ", "")
+            softwareList = softwareList.Replace(vbCr + vbLf, "")
+            softwareList = softwareList.Replace(" ", "")
         Catch ex As Exception
-            s3 = ""
+            softwareList = ""
         End Try
 
     End Sub
