@@ -135,7 +135,7 @@ start:
         Try
             ' This only checks the address format, so a bad address stops before any connection
             ' attempt.
-            Dim ipAddr As IPAddress = IPAddress.Parse(Me.TextBox1.Text)
+            IPAddress.Parse(Me.TextBox1.Text)
             IPGET = True
         Catch ex As Exception
             MessageBox.Show("IP地址不合规则!", "EreECode")
@@ -189,10 +189,8 @@ start:
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
-            Dim strResult As String = ""
             Dim searcher As ManagementObjectSearcher = New ManagementObjectSearcher("SELECT * FROM Win32_DiskDrive")
             Dim temp As String = ""
-            Dim key As Integer = 0
             For Each mo As ManagementObject In searcher.Get
                 temp = temp & mo.Properties("Model").Value + vbCrLf
             Next

@@ -86,10 +86,7 @@ Partial Public Class Form1
     Private Sub getSoftwareList()
         Try
 
-            Dim ObjDR As Object = String.Empty
             Dim s As String
-            Dim s1 As String = ""
-            Dim s2 As String = ""
             Dim strKeyPath32 As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall"
             Dim strKeyPath64 As String = "SOFTWARE\WOW6432Node\Microsoft\Windows\CurrentVersion\Uninstall"
             ' In the 64-bit view the plain Uninstall path holds the native entries and the
@@ -97,11 +94,9 @@ Partial Public Class Form1
             Dim rkRoot As RegistryKey = RegistryKey.OpenBaseKey(RegistryHive.LocalMachine, RegistryView.Registry64)
             Dim win64Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath64)
             Dim win32Path As RegistryKey = rkRoot.OpenSubKey(strKeyPath32)
-            Dim s11 As String = ""
             Dim lstSoftWare = New List(Of String)
             Dim win32Keys As String() = win32Path.GetSubKeyNames()
             For Each itemKey In win32Keys
-                s11 = s11 & itemKey & "   "
                 Dim regKey As RegistryKey = win32Path.OpenSubKey(itemKey)
                 Dim subKeys As String() = regKey.GetValueNames()
                 For Each subName In subKeys
@@ -129,7 +124,6 @@ Partial Public Class Form1
             Try
                 Dim win64Keys As String() = win64Path.GetSubKeyNames()
                 For Each itemKey In win64Keys
-                    s11 = s11 & itemKey & "   "
                     Dim regKey As RegistryKey = win64Path.OpenSubKey(itemKey)
                     Dim subKeys As String() = regKey.GetValueNames()
                     For Each subName In subKeys
